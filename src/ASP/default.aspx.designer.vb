@@ -13,70 +13,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope>
 Public Class admin_passwordgenerator_default_aspx
     Inherits Global.admin_passwordgenerator_default
-
-    '''<summary>
-    '''Head1 control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''</remarks>
-    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
-
-    '''<summary>
-    '''litHead control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''</remarks>
-    Protected WithEvents litHead As Global.System.Web.UI.WebControls.Literal
-
-    '''<summary>
-    '''form1 control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''</remarks>
-    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
-
-    '''<summary>
-    '''Image2 control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''</remarks>
-    Protected WithEvents Image2 As Global.System.Web.UI.WebControls.Image
-
-    '''<summary>
-    '''SqlDataSource2 control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''</remarks>
-    Protected WithEvents SqlDataSource2 As Global.System.Web.UI.WebControls.SqlDataSource
-
-    '''<summary>
-    '''AddButton control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''</remarks>
-    Protected WithEvents AddButton As Global.System.Web.UI.WebControls.LinkButton
-
-    '''<summary>
-    '''ToggleAPIIDsButton control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''</remarks>
-    Protected WithEvents ToggleAPIIDsButton As Global.System.Web.UI.WebControls.LinkButton
-
-    '''<summary>
-    '''GridActions control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''</remarks>
-    Protected WithEvents GridActions As Global.System.Web.UI.HtmlControls.HtmlGenericControl
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared __initialized As Boolean
     Private Shared __stringResource As Object
