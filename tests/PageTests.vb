@@ -154,12 +154,15 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub FilteringByNameKeepsTheMatchingRowsWhateverTheCase()
+    Public Sub FilteringKeepsTheRowsThatContainTheNameWhateverTheCaseOrEqualTheId()
         Site.AddGenerator(2, "Web Policy")
         Site.AddGenerator(3, "Other Policy")
         browser.SignIn("admin")
         browser.PostBack("RadGrid1", "Filter", "RadGrid1$Filter$GeneratorName", "web")
         Assert.Equal({"Web Policy"}, browser.Names())
+        browser.PostBack("ToggleAPIIDsButton", "")
+        browser.PostBack("RadGrid1", "Filter", "RadGrid1$Filter$GeneratorName", "", "RadGrid1$Filter$PasswordGeneratorID", "3")
+        Assert.Equal({"Other Policy"}, browser.Names())
     End Sub
 
     <Fact>
