@@ -99,6 +99,7 @@ Namespace Telerik.Web.UI
                     End If
                 ElseIf Not item.Enabled Then
                     writer.AddAttribute(HtmlTextWriterAttribute.Class, "rmDisabled")
+                    writer.AddStyleAttribute(HtmlTextWriterStyle.Color, "GrayText")
                 End If
                 writer.RenderBeginTag(tag)
                 If item.ImageUrl <> "" Then
