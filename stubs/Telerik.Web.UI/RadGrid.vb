@@ -138,7 +138,7 @@ Namespace Telerik.Web.UI
         End Sub
 
         Protected Overrides Sub Render(writer As HtmlTextWriter)
-            writer.AddAttribute(HtmlTextWriterAttribute.Href, Page.ClientScript.GetPostBackClientHyperlink(grid, "Expand$" & key, True))
+            writer.AddAttribute(HtmlTextWriterAttribute.Href, grid.PostBackLink("Expand$" & key))
             writer.AddAttribute(HtmlTextWriterAttribute.Class, "rgExpand")
             writer.RenderBeginTag(HtmlTextWriterTag.A)
             writer.Write(If(expanded, "&minus;", "+"))
@@ -314,7 +314,7 @@ Namespace Telerik.Web.UI
             Return String.Join(" AND ", conditions)
         End Function
 
-        Private Function PostBackLink(argument As String) As String
+        Friend Function PostBackLink(argument As String) As String
             Return Page.ClientScript.GetPostBackClientHyperlink(Me, argument, True)
         End Function
 
