@@ -41,9 +41,9 @@ Partial Class admin_passwordgenerator_default
         If PageSize = "0" Then
             Me.RadGrid1.AllowPaging = False
         ElseIf PageSize = "Save" Then
-            ' "Save" changes nothing on the grid. It stores the page size already in use, so the
-            ' value saved is the grid's current size and not the word "Save".
-            PageSize = Me.RadGrid1.PageSize
+            ' "Save" changes nothing on the grid. It stores the page size already in use ("0" when
+            ' paging is off), so the value saved is the grid's current size and not the word "Save".
+            PageSize = IIf(Me.RadGrid1.AllowPaging, Me.RadGrid1.PageSize, "0")
         Else
             Me.RadGrid1.AllowPaging = True
             Me.RadGrid1.PageSize = PageSize

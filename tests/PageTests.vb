@@ -95,6 +95,9 @@ Public Class PageTests
         Site.Sql("DELETE FROM GridSettings")
         browser.PostBack("GridActionsComboBox", "", "GridActionsComboBox", "Save")
         Assert.Equal("10", SavedPageSize("admin", "1920x1080"))
+        browser.PostBack("GridActionsComboBox", "", "GridActionsComboBox", "0")
+        browser.PostBack("GridActionsComboBox", "", "GridActionsComboBox", "Save")
+        Assert.Equal("0", SavedPageSize("admin", "1920x1080"))
     End Sub
 
     <Fact>
