@@ -61,13 +61,13 @@ Partial Class admin_passwordgenerator_default
         Me.GridActionsComboBox.SelectedValue = "Grid Layout Actions..."
 
         Dim script As String = "displayPopupMessage('Grid Settings Successfully Saved.');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", script.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", script, True)
     End Sub
 
     Protected Sub RadMenu1_ItemClick(ByVal sender As Object, ByVal e As Telerik.Web.UI.RadMenuEventArgs)
         ' The value is split on "¿" and the first part is taken as the ID. ItemDataBound stores
         ' the bare ID, so the whole value is used.
-        Dim mySplitArray As String() = e.Item.Value.ToString.Split("¿"c)
+        Dim mySplitArray As String() = e.Item.Value.Split("¿"c)
         Dim itemClick As String = e.Item.Text
 
         Select Case itemClick
@@ -87,11 +87,10 @@ Partial Class admin_passwordgenerator_default
 
             ' "PasswordGeneratorID" must be listed in the grid's DataKeyNames, or this lookup
             ' finds no value.
-            Dim ID As String = dataItemHash(CType("PasswordGeneratorID", String)).ToString
+            Dim ID As String = dataItemHash("PasswordGeneratorID").ToString
             ' To use this value to bind to other pages, either use it in the PopupScreen Params, or disable Padding and assign down below to a specific hidden label in the user control if using display template. 
-            Dim sMyValue As String = ID
 
-            RadMenu1.FindItemByText("Delete").Value = sMyValue
+            RadMenu1.FindItemByText("Delete").Value = ID
 
             ' ID 1 is the default generator. Its Delete item is disabled so it cannot be removed
             ' from the grid.
