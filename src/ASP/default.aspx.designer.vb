@@ -23,10 +23,7 @@ Public Class admin_passwordgenerator_default_aspx
         AppRelativeVirtualPath = "~/admin/passwordgenerator/default.aspx"
         If Not __initialized Then
             __stringResource = ReadStringResource()
-            Dim dependencies As String() = New String(1) {}
-            dependencies(0) = "~/admin/passwordgenerator/default.aspx"
-            dependencies(1) = "~/admin/passwordgenerator/default.aspx.vb"
-            __fileDependencies = GetWrappedFileDependencies(dependencies)
+            __fileDependencies = GetWrappedFileDependencies(New String() {"~/admin/passwordgenerator/default.aspx", "~/admin/passwordgenerator/default.aspx.vb"})
             __initialized = True
         End If
         Server.ScriptTimeout = 30000000
@@ -114,9 +111,8 @@ Public Class admin_passwordgenerator_default_aspx
         Dim codeBlock As New RadCodeBlock()
         RadCodeBlock1 = codeBlock
         codeBlock.ID = "RadCodeBlock1"
-        Dim scriptLiteral As LiteralControl = __BuildControl__control8()
         Dim parser As IParserAccessor = codeBlock
-        parser.AddParsedSubObject(scriptLiteral)
+        parser.AddParsedSubObject(__BuildControl__control8())
         Return codeBlock
     End Function
 
@@ -124,9 +120,8 @@ Public Class admin_passwordgenerator_default_aspx
         Dim head As New HtmlHead("head")
         Head1 = head
         head.ID = "Head1"
-        Dim stylesheetLink As HtmlLink = __BuildControl__control3()
         Dim parser As IParserAccessor = head
-        parser.AddParsedSubObject(stylesheetLink)
+        parser.AddParsedSubObject(__BuildControl__control3())
         parser.AddParsedSubObject(__BuildControl__control4())
         parser.AddParsedSubObject(__BuildControl__control5())
         parser.AddParsedSubObject(__BuildControl__control6())
@@ -163,8 +158,7 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control14(__ctrl As AjaxUpdatedControlsCollection)
-        Dim updatedControl As AjaxUpdatedControl = __BuildControl__control15()
-        __ctrl.Add(updatedControl)
+        __ctrl.Add(__BuildControl__control15())
     End Sub
 
     Private Function __BuildControl__control13() As AjaxSetting
@@ -175,8 +169,7 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control12(__ctrl As AjaxSettingsCollection)
-        Dim setting As AjaxSetting = __BuildControl__control13()
-        __ctrl.Add(setting)
+        __ctrl.Add(__BuildControl__control13())
     End Sub
 
     Private Function __BuildControlRadAjaxManager1() As RadAjaxManager
@@ -238,7 +231,6 @@ Public Class admin_passwordgenerator_default_aspx
 
     Public Sub __DataBinding__control22(sender As Object, e As EventArgs)
         Dim target As Label = CType(sender, Label)
-        Dim container As GridItem = CType(target.BindingContainer, GridItem)
         If Page.GetDataItem() IsNot Nothing Then
             target.Text = Convert.ToString(Eval("PasswordGeneratorID"), CultureInfo.CurrentCulture)
         End If
@@ -294,9 +286,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Sub
 
     Private Sub __BuildControl__control25(__ctrl As Control)
-        Dim leadingLiteral As LiteralControl = __BuildControl__control26()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(leadingLiteral)
+        parser.AddParsedSubObject(__BuildControl__control26())
         parser.AddParsedSubObject(__BuildControl__control27())
         parser.AddParsedSubObject(__BuildControl__control28())
     End Sub
@@ -317,9 +308,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control20(__ctrl As Control)
-        Dim leadingLiteral As LiteralControl = __BuildControl__control21()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(leadingLiteral)
+        parser.AddParsedSubObject(__BuildControl__control21())
         parser.AddParsedSubObject(__BuildControl__control22())
         parser.AddParsedSubObject(__BuildControl__control23())
         parser.AddParsedSubObject(__BuildControl__control24())
@@ -352,8 +342,7 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control37(__ctrl As RadMenuItemCollection)
-        Dim deleteItem As RadMenuItem = __BuildControl__control38()
-        __ctrl.Add(deleteItem)
+        __ctrl.Add(__BuildControl__control38())
     End Sub
 
     Private Function __BuildControl__control36() As RadMenuItem
@@ -372,8 +361,7 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control35(__ctrl As RadMenuItemCollection)
-        Dim rootItem As RadMenuItem = __BuildControl__control36()
-        __ctrl.Add(rootItem)
+        __ctrl.Add(__BuildControl__control36())
     End Sub
 
     Private Function __BuildControl__control34() As RadMenu
@@ -403,9 +391,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control32(__ctrl As Control)
-        Dim leadingLiteral As LiteralControl = __BuildControl__control33()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(leadingLiteral)
+        parser.AddParsedSubObject(__BuildControl__control33())
         parser.AddParsedSubObject(__BuildControl__control34())
         parser.AddParsedSubObject(__BuildControl__control39())
     End Sub
@@ -432,14 +419,12 @@ Public Class admin_passwordgenerator_default_aspx
 
     Public Sub __DataBind__control42(sender As Object, e As EventArgs)
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridItem = CType(target.BindingContainer, GridItem)
         target.SetDataBoundString(0, Convert.ToString(Eval("PasswordGeneratorID"), CultureInfo.CurrentCulture))
     End Sub
 
     Private Sub __BuildControl__control41(__ctrl As Control)
-        Dim literal As DataBoundLiteralControl = __BuildControl__control42()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(literal)
+        parser.AddParsedSubObject(__BuildControl__control42())
     End Sub
 
     Private Sub __BuildControl__control43(__ctrl As TableItemStyle)
@@ -477,7 +462,6 @@ Public Class admin_passwordgenerator_default_aspx
 
     Public Sub __DataBind__control48(sender As Object, e As EventArgs)
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridItem = CType(target.BindingContainer, GridItem)
         target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Eval("GeneratorName")), CultureInfo.CurrentCulture))
     End Sub
 
@@ -488,16 +472,14 @@ Public Class admin_passwordgenerator_default_aspx
         editButton.ID = "LinkButton1"
         editButton.CssClass = "GridHyperlink"
         editButton.CommandName = "EditGenerator"
-        Dim nameLiteral As DataBoundLiteralControl = __BuildControl__control48()
         Dim parser As IParserAccessor = editButton
-        parser.AddParsedSubObject(nameLiteral)
+        parser.AddParsedSubObject(__BuildControl__control48())
         AddHandler editButton.DataBinding, AddressOf __DataBinding__control47
         Return editButton
     End Function
 
     Public Sub __DataBinding__control47(sender As Object, e As EventArgs)
         Dim target As LinkButton = CType(sender, LinkButton)
-        Dim container As GridItem = CType(target.BindingContainer, GridItem)
         target.CommandArgument = Convert.ToString(Eval("PasswordGeneratorID"), CultureInfo.CurrentCulture)
     End Sub
 
@@ -508,9 +490,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control45(__ctrl As Control)
-        Dim leadingLiteral As LiteralControl = __BuildControl__control46()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(leadingLiteral)
+        parser.AddParsedSubObject(__BuildControl__control46())
         parser.AddParsedSubObject(__BuildControl__control47())
         parser.AddParsedSubObject(__BuildControl__control49())
     End Sub
@@ -537,14 +518,12 @@ Public Class admin_passwordgenerator_default_aspx
 
     Public Sub __DataBind__control52(sender As Object, e As EventArgs)
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridItem = CType(target.BindingContainer, GridItem)
         target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Eval("GeneratorDescription")), CultureInfo.CurrentCulture))
     End Sub
 
     Private Sub __BuildControl__control51(__ctrl As Control)
-        Dim literal As DataBoundLiteralControl = __BuildControl__control52()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(literal)
+        parser.AddParsedSubObject(__BuildControl__control52())
     End Sub
 
     Private Sub __BuildControl__control53(__ctrl As TableItemStyle)
@@ -587,9 +566,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control55(__ctrl As Control)
-        Dim flagImage As Image = __BuildControl__control56()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(flagImage)
+        parser.AddParsedSubObject(__BuildControl__control56())
         parser.AddParsedSubObject(__BuildControl__control57())
     End Sub
 
@@ -620,14 +598,12 @@ Public Class admin_passwordgenerator_default_aspx
 
     Public Sub __DataBind__control61(sender As Object, e As EventArgs)
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridItem = CType(target.BindingContainer, GridItem)
         target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Eval("PG_MinLength")), CultureInfo.CurrentCulture))
     End Sub
 
     Private Sub __BuildControl__control60(__ctrl As Control)
-        Dim literal As DataBoundLiteralControl = __BuildControl__control61()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(literal)
+        parser.AddParsedSubObject(__BuildControl__control61())
     End Sub
 
     Private Sub __BuildControl__control62(__ctrl As TableItemStyle)
@@ -657,14 +633,12 @@ Public Class admin_passwordgenerator_default_aspx
 
     Public Sub __DataBind__control65(sender As Object, e As EventArgs)
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridItem = CType(target.BindingContainer, GridItem)
         target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Eval("PG_MaxLength")), CultureInfo.CurrentCulture))
     End Sub
 
     Private Sub __BuildControl__control64(__ctrl As Control)
-        Dim literal As DataBoundLiteralControl = __BuildControl__control65()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(literal)
+        parser.AddParsedSubObject(__BuildControl__control65())
     End Sub
 
     Private Sub __BuildControl__control66(__ctrl As TableItemStyle)
@@ -709,9 +683,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control68(__ctrl As Control)
-        Dim flagImage As Image = __BuildControl__control69()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(flagImage)
+        parser.AddParsedSubObject(__BuildControl__control69())
         parser.AddParsedSubObject(__BuildControl__control70())
     End Sub
 
@@ -757,9 +730,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control73(__ctrl As Control)
-        Dim flagImage As Image = __BuildControl__control74()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(flagImage)
+        parser.AddParsedSubObject(__BuildControl__control74())
         parser.AddParsedSubObject(__BuildControl__control75())
     End Sub
 
@@ -805,9 +777,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control78(__ctrl As Control)
-        Dim flagImage As Image = __BuildControl__control79()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(flagImage)
+        parser.AddParsedSubObject(__BuildControl__control79())
         parser.AddParsedSubObject(__BuildControl__control80())
     End Sub
 
@@ -853,9 +824,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control83(__ctrl As Control)
-        Dim flagImage As Image = __BuildControl__control84()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(flagImage)
+        parser.AddParsedSubObject(__BuildControl__control84())
         parser.AddParsedSubObject(__BuildControl__control85())
     End Sub
 
@@ -901,9 +871,8 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control88(__ctrl As Control)
-        Dim flagImage As Image = __BuildControl__control89()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(flagImage)
+        parser.AddParsedSubObject(__BuildControl__control89())
         parser.AddParsedSubObject(__BuildControl__control90())
     End Sub
 
@@ -934,14 +903,12 @@ Public Class admin_passwordgenerator_default_aspx
 
     Public Sub __DataBind__control94(sender As Object, e As EventArgs)
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        Dim container As GridItem = CType(target.BindingContainer, GridItem)
         target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Eval("PG_NumberOfWords")), CultureInfo.CurrentCulture))
     End Sub
 
     Private Sub __BuildControl__control93(__ctrl As Control)
-        Dim literal As DataBoundLiteralControl = __BuildControl__control94()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(literal)
+        parser.AddParsedSubObject(__BuildControl__control94())
     End Sub
 
     Private Sub __BuildControl__control95(__ctrl As TableItemStyle)
@@ -986,8 +953,7 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control97(__ctrl As GridTableViewRelation)
-        Dim relationFields As GridRelationFields = __BuildControl__control98()
-        __ctrl.Add(relationFields)
+        __ctrl.Add(__BuildControl__control98())
     End Sub
 
     Private Sub __BuildControl__control96(__ctrl As GridNestedViewSettings)
@@ -997,12 +963,8 @@ Public Class admin_passwordgenerator_default_aspx
 
     Private Sub __BuildControl__control19(__ctrl As GridTableView)
         __ctrl.NestedViewTemplate = New CompiledBindableTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control20), New ExtractTemplateValuesMethod(AddressOf __ExtractValues__control20))
-        Dim keyNames As String() = New String(0) {}
-        keyNames(0) = "PasswordGeneratorID"
-        __ctrl.DataKeyNames = keyNames
-        keyNames = New String(0) {}
-        keyNames(0) = "PasswordGeneratorID"
-        __ctrl.ClientDataKeyNames = keyNames
+        __ctrl.DataKeyNames = New String() {"PasswordGeneratorID"}
+        __ctrl.ClientDataKeyNames = New String() {"PasswordGeneratorID"}
         __ctrl.PagerStyle.Mode = GridPagerMode.Advanced
         __ctrl.HierarchyLoadMode = GridChildLoadMode.ServerBind
         __BuildControl__control30(__ctrl.Columns)
@@ -1078,8 +1040,7 @@ Public Class admin_passwordgenerator_default_aspx
     End Function
 
     Private Sub __BuildControl__control106(__ctrl As ParameterCollection)
-        Dim generatorParameter As Parameter = __BuildControl__control107()
-        __ctrl.Add(generatorParameter)
+        __ctrl.Add(__BuildControl__control107())
     End Sub
 
     Private Function __BuildControlSqlDataSource2() As SqlDataSource
@@ -1109,9 +1070,8 @@ Public Class admin_passwordgenerator_default_aspx
         button.CssClass = "stLink"
         button.CausesValidation = False
         button.ToolTip = "Add a new Password Strength Policy"
-        Dim captionLiteral As LiteralControl = __BuildControl__control109()
         Dim parser As IParserAccessor = button
-        parser.AddParsedSubObject(captionLiteral)
+        parser.AddParsedSubObject(__BuildControl__control109())
         Return button
     End Function
 
@@ -1130,9 +1090,8 @@ Public Class admin_passwordgenerator_default_aspx
         button.ID = "ToggleAPIIDsButton"
         button.CssClass = "stLink"
         button.CausesValidation = False
-        Dim captionLiteral As LiteralControl = __BuildControl__control111()
         Dim parser As IParserAccessor = button
-        parser.AddParsedSubObject(captionLiteral)
+        parser.AddParsedSubObject(__BuildControl__control111())
         Return button
     End Function
 
@@ -1248,9 +1207,8 @@ Public Class admin_passwordgenerator_default_aspx
         GridActions = actionsDiv
         actionsDiv.ID = "GridActions"
         CType(actionsDiv, IAttributeAccessor).SetAttribute("style", "display:inline;")
-        Dim leadingLiteral As LiteralControl = __BuildControl__control113()
         Dim parser As IParserAccessor = actionsDiv
-        parser.AddParsedSubObject(leadingLiteral)
+        parser.AddParsedSubObject(__BuildControl__control113())
         parser.AddParsedSubObject(__BuildControlGridActionsComboBox())
         parser.AddParsedSubObject(__BuildControl__control123())
         Return actionsDiv
@@ -1268,9 +1226,8 @@ Public Class admin_passwordgenerator_default_aspx
         panel.Width = New Unit(100, UnitType.Percentage)
         panel.Height = New Unit(100, UnitType.Percentage)
         panel.CssClass = "mainPanel"
-        Dim leadingLiteral As LiteralControl = __BuildControl__control17()
         Dim parser As IParserAccessor = panel
-        parser.AddParsedSubObject(leadingLiteral)
+        parser.AddParsedSubObject(__BuildControl__control17())
         parser.AddParsedSubObject(__BuildControlImage2())
         parser.AddParsedSubObject(__BuildControl__control18())
         parser.AddParsedSubObject(__BuildControlRadGrid1())
@@ -1294,9 +1251,8 @@ Public Class admin_passwordgenerator_default_aspx
         Dim form As New HtmlForm()
         form1 = form
         form.ID = "form1"
-        Dim leadingLiteral As LiteralControl = __BuildControl__control10()
         Dim parser As IParserAccessor = form
-        parser.AddParsedSubObject(leadingLiteral)
+        parser.AddParsedSubObject(__BuildControl__control10())
         parser.AddParsedSubObject(__BuildControlRadScriptManager1())
         parser.AddParsedSubObject(__BuildControl__control11())
         parser.AddParsedSubObject(__BuildControlRadAjaxManager1())
@@ -1313,9 +1269,8 @@ Public Class admin_passwordgenerator_default_aspx
     Private Sub __BuildControlTree(__ctrl As admin_passwordgenerator_default_aspx)
         __ctrl.ViewStateEncryptionMode = ViewStateEncryptionMode.Always
         InitializeCulture()
-        Dim leadingLiteral As LiteralControl = __BuildControl__control2()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(leadingLiteral)
+        parser.AddParsedSubObject(__BuildControl__control2())
         parser.AddParsedSubObject(__BuildControlHead1())
         parser.AddParsedSubObject(__BuildControl__control9())
         parser.AddParsedSubObject(__BuildControlform1())
